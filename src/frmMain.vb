@@ -33,7 +33,7 @@ Public Class frmMain
             pContent.Controls.Remove(sender)
         End If
         ' Keep one blank row at index 0 so there is always a place to enter the next folder.
-        If DirectCast(pContent.Controls(0), FolderFromControl).Text.Length <> 0 Then
+        If DirectCast(pContent.Controls(0), FolderFromControl).tbFolder.Text.Length <> 0 Then
             Dim fc As New FolderFromControl
             AddHandler fc.IsEmpty, AddressOf FolderFromControl_IsEmpty
             AddHandler fc.IsFilled, AddressOf FolderFromControl_IsFilled
@@ -196,7 +196,7 @@ Public Class frmMain
             If IO.File.Exists(sNewFolder & IO.Path.GetFileName(sFile)) Then
                 IO.File.Delete(sNewFolder & IO.Path.GetFileName(sFile))
             End If
-            sNewFolder = DoReplace(sNewFolder & IO.Path.GetFileName(sFile))
+            sNewFolder &= DoReplace(IO.Path.GetFileName(sFile))
             Dim swOut As New IO.StreamWriter(sNewFolder)
             swOut.Write(sFileOut)
             swOut.Close()
