@@ -110,12 +110,16 @@ Public Class frmMain
         pContent.Enabled = Not bWorking
 
         Dim s As String = Folder
-        DoReplaceInFolders(s)
-        bWorking = False
+        ' A failed copy still ends the run, so the next one can start; the error goes on to the caller.
+        Try
+            DoReplaceInFolders(s)
+        Finally
+            bWorking = False
 
-        tbToFind.Enabled = Not bWorking
-        tbToReplace.Enabled = Not bWorking
-        pContent.Enabled = Not bWorking
+            tbToFind.Enabled = Not bWorking
+            tbToReplace.Enabled = Not bWorking
+            pContent.Enabled = Not bWorking
+        End Try
 
     End Sub
 
@@ -131,11 +135,11 @@ Public Class frmMain
 
         Dim sNewFolder As String = tbCopyTo.Text
         If sNewFolder.EndsWith("\") = False Then sNewFolder &= "\"
-        ' The source path is mirrored under the target with the drive colon dropped. Example:
-        ' target "D:\Out" and source "C:\Src\A" give "D:\Out\C\Src\A\" before replacing.
-        sNewFolder &= sFolder.Replace(":", "")
+        ' The source path is mirrored under the target with the drive colon dropped, and only the
+        ' mirrored part is replaced. Example: target "D:\Out" and source "C:\Src\A" give
+        ' "D:\Out\C\Src\A\" before replacing.
+        sNewFolder &= DoReplace(sFolder.Replace(":", ""))
         If sNewFolder.EndsWith("\") = False Then sNewFolder &= "\"
-        sNewFolder = DoReplace(sNewFolder)
 
         AddLog("Creating folder: " & sNewFolder)
         IO.Directory.CreateDirectory(sNewFolder)
@@ -167,7 +171,7 @@ Public Class frmMain
 
         Dim DoScan As Boolean = True
 
-        Select Case sFileExt
+        Select Case sFileExt.ToLower
             Case ".dll", ".exe", ".com", ".bin", ".pdb", ".img", ".gif", ".jpg", ".jpeg", ".png", ".bmp", ".resource", ".resources", ".iso", ".rar", ".zip", ".ico", ".cur", ".ani"
                 DoScan = False
 
@@ -179,27 +183,36 @@ Public Class frmMain
         Else
             Dim sFileIn As String
             Dim sw As IO.StreamReader
-            sw = New IO.StreamReader(sFile)
+            sw = New IO.StreamReader(sFile, New System.Text.UTF8Encoding(False, True))
 
-            sFileIn = sw.ReadToEnd
+            Try
+                sFileIn = sw.ReadToEnd
+            Catch ex As System.Text.DecoderFallbackException
+                ' Not UTF-8 (ANSI text, or a binary type not skipped above): read one character a
+                ' byte, so every byte is written back as it was.
+                sw.Close()
+                sw = New IO.StreamReader(sFile, System.Text.Encoding.GetEncoding(28591), False)
+                sFileIn = sw.ReadToEnd
+            End Try
+            ' The copy keeps the encoding read, byte order mark included.
+            Dim enc As System.Text.Encoding = sw.CurrentEncoding
             sw.Close()
 
             sFileOut = DoReplace(sFileIn)
 
             Dim sNewFolder As String = tbCopyTo.Text
             If sNewFolder.EndsWith("\") = False Then sNewFolder &= "\"
-            sNewFolder &= IO.Path.GetDirectoryName(sFile).Replace(":", "")
+            sNewFolder &= DoReplace(IO.Path.GetDirectoryName(sFile).Replace(":", ""))
             If sNewFolder.EndsWith("\") = False Then sNewFolder &= "\"
-            sNewFolder = DoReplace(sNewFolder)
 
 
-            If IO.File.Exists(sNewFolder & IO.Path.GetFileName(sFile)) Then
-                IO.File.Delete(sNewFolder & IO.Path.GetFileName(sFile))
+            If IO.File.Exists(sNewFolder & DoReplace(IO.Path.GetFileName(sFile))) Then
+                IO.File.Delete(sNewFolder & DoReplace(IO.Path.GetFileName(sFile)))
             End If
             sNewFolder &= DoReplace(IO.Path.GetFileName(sFile))
-            Dim swOut As New IO.StreamWriter(sNewFolder)
-            swOut.Write(sFileOut)
-            swOut.Close()
+            Using swOut As New IO.StreamWriter(sNewFolder, False, enc)
+                swOut.Write(sFileOut)
+            End Using
 
         End If
         AddLog("Replacing file done:" & sFile)

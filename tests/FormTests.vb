@@ -6,7 +6,8 @@ Public Class FormTests
 
     Private ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "GlobalRenamerTests" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Src As String = Directory.CreateDirectory(Path.Combine(Root, "src")).FullName
-    Private ReadOnly Out As String = Directory.CreateDirectory(Path.Combine(Root, "out")).FullName
+    ' The copy-to folder holds the find text "foo", which no run may change.
+    Private ReadOnly Out As String = Directory.CreateDirectory(Path.Combine(Root, "fooOut")).FullName
     Private Shared LastDialog As String
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -59,6 +60,8 @@ Public Class FormTests
         File.WriteAllText(Path.Combine(Src, "fooDir", "fooFOO.txt"), "a foo b FOO c Fo")
         File.WriteAllText(Path.Combine(Src, "Keep.txt"), "AbC")
         File.WriteAllBytes(Path.Combine(Src, "foo.png"), png)
+        File.WriteAllBytes(Path.Combine(Src, "Cam.JPG"), png)
+        File.WriteAllBytes(Path.Combine(Src, "fooLatin1.txt"), {99, 97, 102, 233, 32, 102, 111, 111})
         Return png
     End Function
 
@@ -129,6 +132,8 @@ Public Class FormTests
             Assert.Equal("a Bar b Bar c Fo", File.ReadAllText(Target(Src, "BarDir", "BarBar.txt")))
             Assert.Equal("AbC", File.ReadAllText(Target(Src, "Keep.txt")))
             Assert.Equal(png, File.ReadAllBytes(Target(Src, "Bar.png")))
+            Assert.Equal(png, File.ReadAllBytes(Target(Src, "Cam.JPG")))
+            Assert.Equal(New Byte() {99, 97, 102, 233, 32, 66, 97, 114}, File.ReadAllBytes(Target(Src, "BarLatin1.txt")))
             Assert.Equal("Scanning folder done: " & Src, f.lbLog.Items(0))
             Assert.Equal("Scanning folder: " & Src, f.lbLog.Items(f.lbLog.Items.Count - 1))
             Assert.Contains("Skipped file (File extension: .png): " & Path.Combine(Src, "foo.png"), f.lbLog.Items.Cast(Of String))
@@ -176,18 +181,35 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub ReplaceKeepsTextHoldingTheFindTextAndOverwritesOnRerun()
+    Public Sub ReplaceKeepsTextHoldingTheFindTextAndRerunsAfterAFailure()
         MakeTree()
         Using f As frmMain = NewForm("foo", "FooD")
             Dim row As FolderFromControl = AddRow(f, Src)
             row.btnReplace.PerformClick()
             Assert.Equal("a FooD b FooD c Fo", File.ReadAllText(Target(Src, "FooDDir", "FooDFooD.txt")))
 
+            ' A copy that fails ends its run, and the window takes the next one.
+            File.Delete(Target(Src, "FooDDir", "FooDFooD.txt"))
+            Directory.CreateDirectory(Target(Src, "FooDDir", "FooDFooD.txt"))
+            Assert.Throws(Of UnauthorizedAccessException)(Sub() row.btnReplace.PerformClick())
+            Assert.True(f.tbToFind.Enabled And f.pContent.Enabled)
+            Directory.Delete(Target(Src, "FooDDir", "FooDFooD.txt"))
+
             File.WriteAllText(Path.Combine(Src, "fooDir", "fooFOO.txt"), "foo again")
             File.WriteAllBytes(Path.Combine(Src, "foo.png"), {1, 2})
             row.btnReplace.PerformClick()
             Assert.Equal("FooD again", File.ReadAllText(Target(Src, "FooDDir", "FooDFooD.txt")))
             Assert.Equal(New Byte() {1, 2}, File.ReadAllBytes(Target(Src, "FooD.png")))
+
+            ' Folders that differ only in case are copied to one place; the "FooD.txt" of the second
+            ' must leave the first one's copy of "foo.txt" there.
+            Dim lower As String = Directory.CreateDirectory(Path.Combine(Root, "foo")).FullName
+            Dim upper As String = Directory.CreateDirectory(Path.Combine(Root, "FOO")).FullName
+            File.WriteAllText(Path.Combine(lower, "foo.txt"), "foo")
+            File.WriteAllText(Path.Combine(upper, "FooD.txt"), "x")
+            AddRow(f, lower).btnReplace.PerformClick()
+            AddRow(f, upper).btnReplace.PerformClick()
+            Assert.Equal("FooD", File.ReadAllText(Target(Root, "FooD", "FooD.txt")))
         End Using
     End Sub
 End Class
