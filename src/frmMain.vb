@@ -1,7 +1,3 @@
-Imports Compona.Drawing
-Imports Compona.IO
-Imports Compona.Text
-
 Public Class frmMain
 
     ''' <summary>
