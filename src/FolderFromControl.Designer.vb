@@ -12,7 +12,7 @@ Partial Public Class FolderFromControl
 
     Friend WithEvents pContent As Compona.Windows.Forms.PanelControl
     Friend WithEvents tbFolder As System.Windows.Forms.TextBox
-    Friend WithEvents btnShoice As System.Windows.Forms.Button
+    Friend WithEvents btnChoice As System.Windows.Forms.Button
     Friend WithEvents btnReplace As System.Windows.Forms.Button
     Friend WithEvents btnRemove As System.Windows.Forms.Button
     Friend WithEvents fbdFindFolders As System.Windows.Forms.FolderBrowserDialog
@@ -23,7 +23,7 @@ Partial Public Class FolderFromControl
         Me.pContent = New Compona.Windows.Forms.PanelControl
         Me.btnReplace = New System.Windows.Forms.Button
         Me.btnRemove = New System.Windows.Forms.Button
-        Me.btnShoice = New System.Windows.Forms.Button
+        Me.btnChoice = New System.Windows.Forms.Button
         Me.tbFolder = New System.Windows.Forms.TextBox
         Me.fbdFindFolders = New System.Windows.Forms.FolderBrowserDialog
         Me.pContent.SuspendLayout()
@@ -36,7 +36,7 @@ Partial Public Class FolderFromControl
         Me.pContent.BorderStyle = Compona.Windows.Forms.BorderStyle.FixedToolWindow
         Me.pContent.Controls.Add(Me.btnReplace)
         Me.pContent.Controls.Add(Me.btnRemove)
-        Me.pContent.Controls.Add(Me.btnShoice)
+        Me.pContent.Controls.Add(Me.btnChoice)
         Me.pContent.Controls.Add(Me.tbFolder)
         Me.pContent.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pContent.DockPadding.All = 5
@@ -63,13 +63,13 @@ Partial Public Class FolderFromControl
         Me.btnRemove.TabIndex = 6
         Me.btnRemove.Text = "Remove"
         '
-        'btnShoice
+        'btnChoice
         '
-        Me.btnShoice.Location = New System.Drawing.Point(5, 32)
-        Me.btnShoice.Name = "btnShoice"
-        Me.btnShoice.Size = New System.Drawing.Size(59, 24)
-        Me.btnShoice.TabIndex = 3
-        Me.btnShoice.Text = "..."
+        Me.btnChoice.Location = New System.Drawing.Point(5, 32)
+        Me.btnChoice.Name = "btnChoice"
+        Me.btnChoice.Size = New System.Drawing.Size(59, 24)
+        Me.btnChoice.TabIndex = 3
+        Me.btnChoice.Text = "..."
         '
         'tbFolder
         '

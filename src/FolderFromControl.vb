@@ -14,7 +14,7 @@ Partial Public Class FolderFromControl
     End Sub
 
 #Region " Click "
-    Private Sub btnShoice_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShoice.Click
+    Private Sub btnChoice_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChoice.Click
         Dim res As DialogResult = fbdFindFolders.ShowDialog(Me)
         If res = DialogResult.OK Then
             Dim foldername As String = fbdFindFolders.SelectedPath

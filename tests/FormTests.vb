@@ -36,7 +36,7 @@ Public Class FormTests
         Dim row As FolderFromControl = DirectCast(f.pContent.Controls(0), FolderFromControl)
         row.fbdFindFolders.SelectedPath = folder
         AnswerDialog(True)
-        row.btnShoice.PerformClick()
+        row.btnChoice.PerformClick()
         Return row
     End Function
 
@@ -93,7 +93,7 @@ Public Class FormTests
             Assert.Equal(Src, blank.fbdFindFolders.SelectedPath)
 
             AnswerDialog(False)
-            blank.btnShoice.PerformClick()
+            blank.btnChoice.PerformClick()
             Assert.Equal("Browse For Folder", LastDialog)
             Assert.Equal("", blank.tbFolder.Text)
             Assert.Equal(2, f.pContent.Controls.Count)
