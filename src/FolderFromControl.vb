@@ -17,8 +17,7 @@ Partial Public Class FolderFromControl
     Private Sub btnChoice_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChoice.Click
         Dim res As DialogResult = fbdFindFolders.ShowDialog(Me)
         If res = DialogResult.OK Then
-            Dim foldername As String = fbdFindFolders.SelectedPath
-            tbFolder.Text = foldername
+            tbFolder.Text = fbdFindFolders.SelectedPath
         End If
         ' A cancelled dialog keeps the old text, so no event fires, and choosing another folder
         ' while one is set raises nothing.

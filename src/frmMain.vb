@@ -105,10 +105,9 @@ Public Class frmMain
         tbToReplace.Enabled = Not bWorking
         pContent.Enabled = Not bWorking
 
-        Dim s As String = Folder
         ' A failed copy still ends the run, so the next one can start; the error goes on to the caller.
         Try
-            DoReplaceInFolders(s)
+            DoReplaceInFolders(Folder)
         Finally
             bWorking = False
 
@@ -216,12 +215,10 @@ Public Class frmMain
     End Function
 
     Private Function DoReplace(ByVal s As String) As String
-        Dim sLastString As String
         Dim sReplaceString As String
         Dim sFindString As String
         Dim sFindStringUpper As String
         Dim nFound As Integer = 0
-        sLastString = s
         sFindStringUpper = s.ToUpper
         sFindString = tbToFind.Text.ToUpper
         sReplaceString = tbToReplace.Text
@@ -235,9 +232,9 @@ Public Class frmMain
             nFound = sFindStringUpper.IndexOf(sFindString, nFound)
             Dim sFirst As String
             If nFound >= 0 Then
-                sFirst = sLastString.Substring(nStart, nFound - nStart)
+                sFirst = s.Substring(nStart, nFound - nStart)
             Else
-                sFirst = sLastString.Substring(nStart)
+                sFirst = s.Substring(nStart)
             End If
             sNewString &= sFirst
             If nFound < 0 Then
