@@ -177,21 +177,21 @@ Public Class frmMain
             AddLog("Skipped file (File extension: " & sFileExt & "): " & sFile)
         Else
             Dim sFileIn As String
-            Dim sw As IO.StreamReader
-            sw = New IO.StreamReader(sFile, New System.Text.UTF8Encoding(False, True))
+            Dim sr As IO.StreamReader
+            sr = New IO.StreamReader(sFile, New System.Text.UTF8Encoding(False, True))
 
             Try
-                sFileIn = sw.ReadToEnd
+                sFileIn = sr.ReadToEnd
             Catch ex As System.Text.DecoderFallbackException
                 ' Not UTF-8 (ANSI text, or a binary type not skipped above): read one character a
                 ' byte, so every byte is written back as it was.
-                sw.Close()
-                sw = New IO.StreamReader(sFile, System.Text.Encoding.GetEncoding(28591), False)
-                sFileIn = sw.ReadToEnd
+                sr.Close()
+                sr = New IO.StreamReader(sFile, System.Text.Encoding.GetEncoding(28591), False)
+                sFileIn = sr.ReadToEnd
             End Try
             ' The copy keeps the encoding read, byte order mark included.
-            Dim enc As System.Text.Encoding = sw.CurrentEncoding
-            sw.Close()
+            Dim enc As System.Text.Encoding = sr.CurrentEncoding
+            sr.Close()
 
             sFileOut = DoReplace(sFileIn)
 
@@ -217,9 +217,9 @@ Public Class frmMain
     Private Function DoReplace(ByVal s As String) As String
         Dim sReplaceString As String
         Dim sFindString As String
-        Dim sFindStringUpper As String
+        Dim sUpperString As String
         Dim nFound As Integer = 0
-        sFindStringUpper = s.ToUpper
+        sUpperString = s.ToUpper
         sFindString = tbToFind.Text.ToUpper
         sReplaceString = tbToReplace.Text
 
@@ -229,7 +229,7 @@ Public Class frmMain
             ' The search runs on an upper-cased copy while the text is cut from the original, so
             ' case is kept outside matches. An empty find text would never advance, and
             ' DoReplaceInFolder rules that out.
-            nFound = sFindStringUpper.IndexOf(sFindString, nFound)
+            nFound = sUpperString.IndexOf(sFindString, nFound)
             Dim sFirst As String
             If nFound >= 0 Then
                 sFirst = s.Substring(nStart, nFound - nStart)
